@@ -60,6 +60,7 @@ Public Class ActiveReport
         Dim objDetail = Sections.Values.OfType(Of Detail).First
         Dim objPageHeader = Sections.Values.OfType(Of PageHeader).First
         Dim objGroupHeader = Sections.Values.OfType(Of GroupHeader).First
+        Dim objControls = Sections.Values.SelectMany(Function(s) s.Controls).ToList
         Dim page As List(Of String) = Nothing
         Dim sngRest As Single
         Dim intGroupPage As Integer
@@ -71,7 +72,7 @@ Public Class ActiveReport
             RaiseEvent FetchData(Me, eArgs)
             If eArgs.EOF Then Exit Do
 
-            For Each objControl In Sections.Values.SelectMany(Function(s) s.Controls)
+            For Each objControl In objControls
                 If objControl.DataField <> "" Then objControl.Text = CStr(Fields(objControl.DataField).Value)
             Next
             If Not objDetail.Visible Then Continue Do
@@ -91,7 +92,7 @@ Public Class ActiveReport
                 Document.Pages.Add(page)
                 intGroupPage += 1
                 sngRest = msngPageHeight
-                For Each objTextBox In Sections.Values.SelectMany(Function(s) s.Controls).OfType(Of TextBox)
+                For Each objTextBox In objControls.OfType(Of TextBox)
                     If objTextBox.SummaryRunning = SummaryRunning.All Then objTextBox.Text = CStr(Document.Pages.Count)
                     If objTextBox.SummaryRunning = SummaryRunning.Group Then objTextBox.Text = CStr(intGroupPage)
                 Next
