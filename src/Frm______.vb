@@ -15,7 +15,7 @@ Public Class Rpt商品抽出リスト
     ''' Band counter for Detail_Format. It is raised only for selected rows, so hidden rows do not
     ''' break the alternation, and it is reset in PageHeader_Format.
     ''' </summary>
-    Private i As Integer = 1
+    Private mintBand As Integer = 1
     Private mintGyo As Integer
     Private mintDataMax As Integer
     ''' <summary>
@@ -487,7 +487,7 @@ Public Class Rpt商品抽出リスト
         Else
             Me.Detail.Visible = True
             'Backgroundcolor変更
-            i = i + 1
+            mintBand = mintBand + 1
             '項目数 BACK時用10/04
             For j = 2 To UBound(mudt項目情報)
                 ' The j numbering is shared with subヘッダー項目設定処理 and with the Fields added in
@@ -630,9 +630,9 @@ Public Class Rpt商品抽出リスト
         '■■■2020.02.12 Update End
 
         '### 2021.11.22 Update Start ************************************ ###
-        If i Mod 2 = 0 Then
-            ' Even values of i shade the row. Odd values use Color.Empty, which leaves the section
-            ' uncolored.
+        If mintBand Mod 2 = 0 Then
+            ' Even values of mintBand shade the row. Odd values use Color.Empty, which leaves the
+            ' section uncolored.
             Me.Detail.BackColor = Color.Gainsboro
         Else
             Me.Detail.BackColor = Color.Empty
@@ -860,6 +860,6 @@ Public Class Rpt商品抽出リスト
         End If
         ' Resets the band counter at each page header, so the gray/plain alternation restarts on
         ' every page instead of running across the report.
-        i = 0
+        mintBand = 0
     End Sub
 End Class
