@@ -458,7 +458,6 @@ Public Class Rpt商品抽出リスト
     ''' unbound Fields.
     ''' </summary>
     Private Sub Rpt商品抽出リスト_FetchData(sender As Object, eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
-        Dim clmNum As Integer = gPrintDBTable.Columns.Count
         '項目数 BACK時用10/04
 
         Dim j As Integer = 0
